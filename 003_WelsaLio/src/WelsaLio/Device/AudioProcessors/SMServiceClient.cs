@@ -2,7 +2,7 @@ using System.Linq;
 
 namespace WelsaLio.Device.AudioProcessors
 {
-    internal sealed class SMServiceClient : AudioProcessorBase
+    internal sealed class SMServiceClient : AudioProcessorDolbyCp850
     {
         private WelsaLio.Device.AudioProcessors.API.DolbyCP950.SystemManagementService_v1_1Client TS62Client;
         private System.Collections.Generic.List<WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro> __macros = new System.Collections.Generic.List<WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro>();
@@ -39,7 +39,7 @@ namespace WelsaLio.Device.AudioProcessors
         {
         }
 
-        protected override void _ConnectImpl(string _ip, System.ServiceModel.BasicHttpBinding _binding)
+        protected override void InternalConnect(string _ip, System.ServiceModel.BasicHttpBinding _binding)
         {
             try
             {
@@ -57,12 +57,12 @@ namespace WelsaLio.Device.AudioProcessors
             }
         }
 
-        protected override void _GetMacroImpl()
+        protected override void InternalGetMacrosList()
         {
             var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.listMacrosRequest() { };
 
             // Do another async request here to ensure UI doesn't block.
-            DoAsync<WelsaLio.Device.AudioProcessors.API.DolbyCP950.listMacrosRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro[]>(
+            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.listMacrosRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro[]>(
             TS62Client.BeginlistMacros, TS62Client.EndlistMacros, request, string.Empty,
             delegate (WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro[] results, string source)
             {
@@ -73,11 +73,11 @@ namespace WelsaLio.Device.AudioProcessors
             );
         }
 
-        protected override void _GetCurrentMacroImpl()
+        protected override void InternalGetCurrentMacro()
         {
             var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.getCurrentMacroRequest() { };
 
-            DoAsync<WelsaLio.Device.AudioProcessors.API.DolbyCP950.getCurrentMacroRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.getCurrentMacroResponse>(
+            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.getCurrentMacroRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.getCurrentMacroResponse>(
             TS62Client.BegingetCurrentMacro, TS62Client.EndgetCurrentMacro, request, "DOLBY_AP1_MACRO_GET",
                     delegate (WelsaLio.Device.AudioProcessors.API.DolbyCP950.getCurrentMacroResponse results, string source)
                     {
@@ -87,17 +87,17 @@ namespace WelsaLio.Device.AudioProcessors
                         {
                             Value = returnString
                         };
-                        dict_status[source] = s_Status;
+                        S_Devices[source] = s_Status;
                     }
             );
         }
 
-        protected override void GetMuteImpl()
+        protected override void InternalGetMute()
         {
             var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.getMuteRequest() { };
 
             // Do another async request here to ensure UI doesn't block.
-            DoAsync<WelsaLio.Device.AudioProcessors.API.DolbyCP950.getMuteRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.getMuteResponse>(
+            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.getMuteRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.getMuteResponse>(
             TS62Client.BegingetMute, TS62Client.EndgetMute, request, "DOLBY_AP1_MUTE_GET",
             delegate (WelsaLio.Device.AudioProcessors.API.DolbyCP950.getMuteResponse results, string source)
             {
@@ -105,7 +105,7 @@ namespace WelsaLio.Device.AudioProcessors
                 {
                     Value = results.isMuted ? "true" : "false"
                 };
-                dict_status[source] = s_Status;
+                S_Devices[source] = s_Status;
             }
             );
         }
@@ -116,19 +116,19 @@ namespace WelsaLio.Device.AudioProcessors
             {
                 Value = results.gain
             };
-            dict_status[source] = s_Status;
+            S_Devices[source] = s_Status;
         }
 
-        protected override void _GetGainImpl()
+        protected override void InternalGetGain()
         {
             var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.getGainRequest() { };
 
             // Do another async request here to ensure UI doesn't block.
-            DoAsync<WelsaLio.Device.AudioProcessors.API.DolbyCP950.getGainRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.getGainResponse>(
+            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.getGainRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.getGainResponse>(
             TS62Client.BegingetGain, TS62Client.EndgetGain, request, "DOLBY_AP1_GAIN_GET", _GetGainImplCallback);
         }
 
-        protected override bool _IsTS62Opened()
+        protected override bool InternalIsConnected()
         {
             if (TS62Client == null)
             {
@@ -137,14 +137,14 @@ namespace WelsaLio.Device.AudioProcessors
             return TS62Client.ChannelFactory.State == System.ServiceModel.CommunicationState.Opened;
         }
 
-        protected override void _SetGainImpl(string _value)
+        protected override void InternalSetGain(string _value)
         {
             var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.setGainRequest() { gain = _value };
-            DoAsync<WelsaLio.Device.AudioProcessors.API.DolbyCP950.setGainRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.setGainResponse>(
+            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.setGainRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.setGainResponse>(
             TS62Client.BeginsetGain, TS62Client.EndsetGain, request);
         }
 
-        protected override void _SetMacroImpl(string _name)
+        protected override void InternalSetMacro(string _name)
         {
             System.Collections.Generic.List<WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro> curMacroList = __macros;
             WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro result = FindMacroId(curMacroList, _name);
@@ -154,19 +154,19 @@ namespace WelsaLio.Device.AudioProcessors
             }
             var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.setCurrentMacroRequest() { id = result.id };
 
-            DoAsync<WelsaLio.Device.AudioProcessors.API.DolbyCP950.setCurrentMacroRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.setCurrentMacroResponse>(
+            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.setCurrentMacroRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.setCurrentMacroResponse>(
                 TS62Client.BeginsetCurrentMacro, TS62Client.EndsetCurrentMacro, request);
         }
 
-        protected override void _SetMuteImpl(bool _value)
+        protected override void InternalSetMute(bool _value)
         {
             // Perform the Async request.
             var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.setMuteRequest() { shouldBeMuted = _value };
-            DoAsync<WelsaLio.Device.AudioProcessors.API.DolbyCP950.setMuteRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.setMuteResponse>(
+            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.setMuteRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.setMuteResponse>(
             TS62Client.BeginsetMute, TS62Client.EndsetMute, request);
         }
 
-        public override System.Collections.Generic.IEnumerable<System.String> GetMacros()
+        public override System.Collections.Generic.IEnumerable<System.String> GetMacroArray()
         {
             return __macros.Select(a => a.name);
         }
