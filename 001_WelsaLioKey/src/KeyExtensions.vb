@@ -102,6 +102,10 @@ Public Class LicInfoProvider
 
     Private Shared ReadOnly encWin1252 As Text.Encoding = Text.CodePagesEncodingProvider.Instance.GetEncoding(1252)
 
+    Shared Sub New()
+        Text.Encoding.RegisterProvider(Text.CodePagesEncodingProvider.Instance)
+    End Sub
+
     Friend Function GetCount() As Int32
         If ComputerInfo Is Nothing Then
             GetComputerInfo0()
@@ -134,14 +138,13 @@ Public Class LicInfoProvider
 
     End Sub
 
-    Friend Sub SplitAndSwap(buffer As ReadOnlySpan(Of Byte), <Out> ByRef serial As String)
+    Friend Sub SplitAndSwap(buffer As Byte(), <Out> ByRef serial As String)
 
         Dim i2 As Int32 = buffer(1) + buffer(0) * 255
-        buffer = buffer.Slice(2)
 
         Dim i As Int32 = i2 \ 2
-        Dim buffer1 As String = encWin1252.GetString(buffer.Slice(0, i))
-        Dim ser As String = encWin1252.GetString(buffer.Slice(i, i))
+        Dim buffer1 As String = encWin1252.GetString(buffer, 2, i)
+        Dim ser As String = encWin1252.GetString(buffer, 2 + i, i)
         serial = ser + buffer1
 
     End Sub

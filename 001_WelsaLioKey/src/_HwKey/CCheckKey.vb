@@ -299,7 +299,7 @@ Namespace _HwKey
         Public Function _ProductsAll() As S_Product()
             _ProductsAll = Nothing
 
-            Dim iTrovati As Int32 = 0
+            Dim iTrovati As Int32 = -1
             Dim oRet() As S_Product = New S_Product() {}
 
             Dim iMax As Int32 = modMiscellaneous._Enum_GetMax(GetType(CHwKey.EnumKeyProducts))
@@ -324,7 +324,7 @@ Namespace _HwKey
                                     oRet(iTrovati).Type = oProduct.Type
                                     oRet(iTrovati).iKey = iKey
                                     oRet(iTrovati).iRemote = iRemote
-                                    oRet(iTrovati).Remote = _remote._remoteEntries(iRemote).mv
+                                    oRet(iTrovati).Remote = _remote._remoteEntries(iRemote)._machineName
 
                                     ' Only Rockey4ND IDs shorter than 30 characters are normalised
                                     ' through Int64. For example, 000123 becomes 123. Other
@@ -405,7 +405,7 @@ Namespace _HwKey
                                     oProductReturn(iProductStored).Type = oProduct.Type
                                     oProductReturn(iProductStored).iKey = iKey
                                     oProductReturn(iProductStored).iRemote = iRemote
-                                    oProductReturn(iProductStored).Remote = _remote._remoteEntries(iRemote).mv
+                                    oProductReturn(iProductStored).Remote = _remote._remoteEntries(iRemote)._machineName
 
                                     sIDStored = String.Empty
                                     If oProductReturn(iProductStored).Type = CHwKey.EnumType.Rockey4ND AndAlso oProduct.ID.Length < 30 Then
@@ -459,13 +459,13 @@ Namespace _HwKey
                 If localOnly = False AndAlso Not String.IsNullOrEmpty(_Remote_Address) Then
 #Region ""
                     oProductToAdd.AddRange(oProductReturn)
-                    ' No seat is held here. Find the remote entry for this machine: mu equal to
-                    ' the MAC, or mv equal to the machine name ignoring case. Only the first such
+                    ' No seat is held here. Find the remote entry for this machine: _address equal to
+                    ' the MAC, or _machineName equal to the machine name ignoring case. Only the first such
                     ' entry is checked.
                     If _state._remoteActive = False Then 'Possibile sia scaduta
                         Dim bRemoveUsbKey As Boolean = False
                         For iRemote = 0 To _remote._MaxRemote - 1
-                            If _remote._remoteEntries(iRemote).mu = _state._macAddress OrElse String.Compare(_remote._remoteEntries(iRemote).mv, Environment.MachineName, True) = 0 Then
+                            If _remote._remoteEntries(iRemote)._address = _state._macAddress OrElse String.Compare(_remote._remoteEntries(iRemote)._machineName, Environment.MachineName, True) = 0 Then
                                 For I = oProductToAdd.Count - 1 To 0 Step -1
                                     If oProductToAdd(I).iRemote = iRemote Then
                                         Select Case oProductToAdd(I).oProduct.Key
@@ -576,7 +576,7 @@ Namespace _HwKey
             Dim iPro As S_Product = Nothing
             Dim iRemote As Int32 = _remote._MaxRemote - 1
             For I = 0 To iRemote
-                If _remote._remoteEntries(I).mu = _state._macAddress OrElse String.Compare(_remote._remoteEntries(I).mv, Environment.MachineName, True) = 0 Then
+                If _remote._remoteEntries(I)._address = _state._macAddress OrElse String.Compare(_remote._remoteEntries(I)._machineName, Environment.MachineName, True) = 0 Then
                     Exit For
                 End If
             Next

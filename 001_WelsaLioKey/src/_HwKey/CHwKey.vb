@@ -770,7 +770,7 @@ Namespace _HwKey
 
                 If Me.mudtTimer._started Then
                     Me.mudtTimer._started = False
-                    Me.mudtTimer._worker.Abort()
+                    If Me.mudtTimer._worker IsNot Threading.Thread.CurrentThread Then Me.mudtTimer._worker.Join()
 
                 End If
 
@@ -886,7 +886,7 @@ Namespace _HwKey
 
                 Threading.Thread.Sleep(mcintSpeedLoop)
 
-            Loop
+            Loop While Me.mudtTimer._started
 
         End Sub
 
@@ -1228,10 +1228,10 @@ Namespace _HwKey
 
                             If Asc(sx.Substring(0, 1)) = 0 Then
 
-                                stKeyData.Filler = sx.Substring(1, 1)
-                                year = 2000 + Asc(sx.Substring(2, 1))
-                                month = Asc(sx.Substring(3, 1))
-                                day = Asc(sx.Substring(4, 1))
+                                stKeyData.Filler = sx.Substring(1, 2)
+                                year = 2000 + Asc(sx.Substring(3, 1))
+                                month = Asc(sx.Substring(4, 1))
+                                day = Asc(sx.Substring(5, 1))
 
                                 If year <= 2000 OrElse month = 0 OrElse day = 0 Then
                                     dx = DateTime.UtcNow.AddYears(30)
@@ -1248,10 +1248,10 @@ Namespace _HwKey
                                 stKeyData.dWrite = dx
                                 dx = Nothing
 
-                                If sx.Length = 5 Then
+                                If sx.Length = 6 Then
                                     sx = String.Empty
                                 Else
-                                    sx = sx.Remove(0, 5)
+                                    sx = sx.Remove(0, 6)
                                 End If
 
                                 stKeyData.Client = sx

@@ -283,7 +283,7 @@ Namespace _HwKey
                         iRet = _Rockey(DongleCommand.FM_READ_DATA, _keys(iDong).Handle, lhand, mhand, nFrom, nLen, lpcode3, lpcode4, bData)
                         If iRet = 0 Then
                             bOk = True
-                            _LicInfo.SplitAndSwap(bData.AsSpan(), sData)
+                            _LicInfo.SplitAndSwap(bData, sData)
                             .Data = sData
                             'Entschlüsselung:
                             sData = _NumberCrypt(.HardwareId)
