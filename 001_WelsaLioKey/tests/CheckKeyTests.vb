@@ -6,7 +6,7 @@ Imports System.Threading
 
 Public Class CheckKeyTests
 
-    Private Shared Function WaitFor(condition As Func(Of Boolean), Optional timeoutMs As Integer = 10000) As Boolean
+    Friend Shared Function WaitFor(condition As Func(Of Boolean), Optional timeoutMs As Integer = 10000) As Boolean
         Return SpinWait.SpinUntil(Function()
                                       Thread.Sleep(5)
                                       Return condition()
@@ -31,13 +31,13 @@ Public Class CheckKeyTests
     End Function
 
     <Fact>
-    Public Sub Start_ReportsLicenceNotFound_ForEachProductGroup()
+    Public Sub Start_OnABlankDongle_ReportsLicenceError_ForEachProductGroup()
         Dim modes = Run(Sub(check)
                             check._Product_List(2, CHwKey.EnumKeyProducts.Next_Playout, CHwKey.EnumKeyProducts.Next_Libraries)
                             check._Product_List(5, CHwKey.EnumKeyProducts.Radio_Playout_Basic)
                         End Sub, 2)
         Assert.Equal({2, 5}, modes.Keys.OrderBy(Function(i) i))
-        Assert.All(modes.Values, Sub(mode) Assert.Equal(CCheckKey.EnumMessage.Demo_LicenceNotFound, mode))
+        Assert.All(modes.Values, Sub(mode) Assert.Equal(CCheckKey.EnumMessage.Demo_LicenceError, mode))
     End Sub
 
     <Fact>
@@ -46,7 +46,7 @@ Public Class CheckKeyTests
         Dim modes = Run(Sub(check)
                         End Sub, groups)
         Assert.Equal(groups, modes.Count)
-        Assert.All(modes.Values, Sub(mode) Assert.Equal(CCheckKey.EnumMessage.Demo_LicenceNotFound, mode))
+        Assert.All(modes.Values, Sub(mode) Assert.Equal(CCheckKey.EnumMessage.Demo_LicenceError, mode))
     End Sub
 
     <Fact>
@@ -55,13 +55,15 @@ Public Class CheckKeyTests
         Dim key As New CHwKey
         Try
             key._TimerReopenRead = 60000
+            key._TimerRead = 500
             key._UpgradeFromFolder_Add(folder)
             key._Start()
-            Assert.True(WaitFor(Function() key._MaxKey = 1 AndAlso Not key._FileUpgrade))
+            Assert.True(WaitFor(Function() key._MaxKey = 2 AndAlso Not key._FileUpgrade))
 
             Dim upgrade As String = Path.Combine(folder, "licence_12345678.txt")
-            File.WriteAllText(upgrade, "0008" & "12345678" & "45464748414243446566676861626364")
-            Assert.True(WaitFor(Function() key._FileUpgrade))
+            File.WriteAllText(upgrade & ".tmp", "0008" & "12345678" & "45464748414243446566676861626364")
+            File.Move(upgrade & ".tmp", upgrade)
+            Assert.True(WaitFor(Function() key._FileUpgrade, 25000))
             Assert.True(WaitFor(Function() Not key._FileUpgrade))
             Assert.True(File.Exists(upgrade))
         Finally

@@ -628,7 +628,7 @@ Namespace _HwKey
                 Me.mudtST._pendingUpgrade = True
             Else
 
-                HWMax = Math.Min(Me._MaxKey, Me.mudtHW.Length)
+                HWMax = Math.Min(Me._MaxKey, Me.mudtHW.Length) - 1
 
                 For HWIndex = 0 To HWMax
 

@@ -131,8 +131,8 @@ Namespace _HwKey
 
 #Region "Members of _Remote Class"
     Public Sub _Init()
-
-
+      If _udpSend Is Nothing Then _udpSend = New _Udp.CSend
+      If _udpReceive Is Nothing Then _udpReceive = New _Udp.CReceive
     End Sub
     Public Sub _DeInit()
       Try
@@ -158,6 +158,7 @@ Namespace _HwKey
     Public Sub _Start()
       '//- Verificamos si se esta ejecutando el modulo.
       If _worker._isRunning = True Then Return
+      Me._Init()
       '//- Verificamos si se configuro el puerto.
       If Me.CreateWorker() = False Then Return
       '//- Creamos thread.
@@ -367,7 +368,7 @@ Namespace _HwKey
 
                                                 Threading.Thread.Sleep(30)
 
-                                              Loop
+                                              Loop While _worker._isRunning
 
                                             End Sub)
             '//- Verificamos si el thread es background
@@ -391,7 +392,7 @@ Namespace _HwKey
       Try
         If _worker._isRunning = True Then
           _worker._isRunning = False
-          _worker._thread.Abort()
+          If _worker._thread IsNot Threading.Thread.CurrentThread Then _worker._thread.Join()
         End If
       Catch
       End Try
@@ -700,10 +701,10 @@ Namespace _HwKey
 
     End Sub
 
-    Private Sub OnSendDataReceived(ByVal source As String, ByVal data As _Udp.CSend.S_ReceiveData)
+    Private Sub OnSendDataReceived(ByVal source As String, ByVal data As _Udp.CSend.S_ReceiveData) Handles _udpSend._evReceived
       Me.ProcessReceived(data)
     End Sub
-    Private Sub OnReceiveDataReceived(ByVal source As String, ByVal data As _Udp.CReceive.S_ReceiveData)
+    Private Sub OnReceiveDataReceived(ByVal source As String, ByVal data As _Udp.CReceive.S_ReceiveData) Handles _udpReceive._evReceived
       Dim f_s_Receive As _Udp.CSend.S_ReceiveData = Nothing
       f_s_Receive.Sender = data.Sender
       f_s_Receive.Value = data.Value
