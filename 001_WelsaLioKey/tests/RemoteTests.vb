@@ -7,13 +7,6 @@ Imports System.Threading
 ' on 127.0.0.1:29008, the port CRemote sends to.
 Public Class RemoteTests
 
-    Private Shared Function WaitFor(condition As Func(Of Boolean), Optional timeoutMs As Integer = 10000) As Boolean
-        Return SpinWait.SpinUntil(Function()
-                                      Thread.Sleep(20)
-                                      Return condition()
-                                  End Function, timeoutMs)
-    End Function
-
     Private Shared Function StartServer() As Process
         Dim dll As String = GetType(RemoteTests).Assembly.GetCustomAttributes(Of AssemblyMetadataAttribute)().First(Function(a) a.Key = "LicenseServer").Value
         Assert.True(File.Exists(dll), dll)
@@ -44,10 +37,10 @@ Public Class RemoteTests
         AddHandler remote._evAdded, Sub(sender, exist, key, text) If text <> "" Then answers.Enqueue((exist, key))
         Try
             remote._Start()
-            Assert.True(WaitFor(Function() found AndAlso remote._MaxRemote = 1 AndAlso remote._MaxKey(0) = 0))
+            Assert.True(CheckKeyTests.WaitFor(Function() found AndAlso remote._MaxRemote = 1 AndAlso remote._MaxKey(0) = 0))
 
             remote._Add("Next_Playout")
-            Assert.True(WaitFor(Function() Not answers.IsEmpty))
+            Assert.True(CheckKeyTests.WaitFor(Function() Not answers.IsEmpty))
             Assert.False(answers.First().Exist)
             Assert.NotEqual(CCheckKey.EnumMessage.Normal, answers.First().Key.Mode)
         Finally
@@ -62,12 +55,12 @@ Public Class RemoteTests
         Dim remote As New CRemote With {._Address = "127.0.0.1"}
         Try
             remote._Start()
-            Assert.True(WaitFor(Function() remote._MaxRemote = 1))
+            Assert.True(CheckKeyTests.WaitFor(Function() remote._MaxRemote = 1))
 
             StopServer(server)
             Thread.Sleep(7000)
             Assert.Equal(1, remote._MaxRemote)
-            Assert.True(WaitFor(Function() remote._MaxRemote = 0, 15000))
+            Assert.True(CheckKeyTests.WaitFor(Function() remote._MaxRemote = 0, 15000))
         Finally
             remote._Dispose()
             StopServer(server)
@@ -84,7 +77,7 @@ Public Class RemoteTests
             check._Product_List(3, CHwKey.EnumKeyProducts.TVM_Playout_Corporate)
             check._Start()
             check._Remote_Add(check._ToStr(CHwKey.EnumKeyProducts.TVM_Playout_Corporate))
-            Assert.True(WaitFor(Function() modes.ContainsKey(3) AndAlso check._ProductsAll().Any(Function(p) p.iRemote = 0 AndAlso p.oProduct.Key = CHwKey.EnumKeyProducts.TVM_Playout_Corporate)))
+            Assert.True(CheckKeyTests.WaitFor(Function() modes.ContainsKey(3) AndAlso check._ProductsAll().Any(Function(p) p.iRemote = 0 AndAlso p.oProduct.Key = CHwKey.EnumKeyProducts.TVM_Playout_Corporate)))
             Thread.Sleep(4000)
             Assert.Equal({3}, modes.Keys)
             Assert.NotEqual(CCheckKey.EnumMessage.Normal, modes(3))
