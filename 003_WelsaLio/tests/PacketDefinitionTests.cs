@@ -32,10 +32,10 @@ namespace WelsaLio.Tests
         }
 
         [Fact]
-        public void AMessageIsCompleteWhenItEndsInCarriageReturnLineFeed()
+        public void AMessageIsCompleteWhenItEndsInTwoLineFeeds()
         {
-            Assert.True(_definition.MessageComplete(new MemoryStream(Bytes("dolby_ap1_gain_set 55\r\n"))));
-            Assert.False(_definition.MessageComplete(new MemoryStream(Bytes("dolby_ap1_gain_set 55\n\n"))));
+            Assert.True(_definition.MessageComplete(new MemoryStream(Bytes("dolby_ap1_gain_set 55\n\n"))));
+            Assert.False(_definition.MessageComplete(new MemoryStream(Bytes("dolby_ap1_gain_set 55\r\n"))));
             Assert.False(_definition.MessageComplete(new MemoryStream(Bytes("\n"))));
         }
 

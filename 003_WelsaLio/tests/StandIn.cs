@@ -16,11 +16,11 @@ namespace WelsaLio.Tests
         public int Tcp { get; }
         public int Https { get; }
 
-        public StandIn()
+        public StandIn(params string[] options)
         {
             var dll = typeof(StandIn).Assembly.GetCustomAttributes<AssemblyMetadataAttribute>().Single(a => a.Key == "ProcessorStandIn").Value;
             var start = new ProcessStartInfo("dotnet") { RedirectStandardOutput = true, UseShellExecute = false };
-            foreach (var arg in new[] { dll, "--http", "0", "--tcp", "0", "--https", "0" }) start.ArgumentList.Add(arg);
+            foreach (var arg in new[] { dll, "--http", "0", "--tcp", "0", "--https", "0" }.Concat(options)) start.ArgumentList.Add(arg);
             _process = Process.Start(start);
             try
             {

@@ -1,8 +1,9 @@
 // A plain stand-in of the Dolby CP850/CP950 audio processor, for the tests and the example of 003_WelsaLio; it is
 // not the device. From the state it keeps (a few named macros, the current one, a gain and a mute flag) it serves on
 // 127.0.0.1 the two SOAP system management endpoints (plain HTTP), the plain-text control protocol (TCP) and an HTTPS
-// page that asks for credentials and sets a session cookie when they come (any credentials are taken).
-// Usage: ProcessorStandIn [--http PORT] [--tcp PORT] [--https PORT]; 0 takes a free port. The bound ports are
+// page that asks for credentials and sets a session cookie when they come (any credentials are taken, or with
+// --account NAME:PASSWORD only that account's).
+// Usage: ProcessorStandIn [--http PORT] [--tcp PORT] [--https PORT] [--account NAME:PASSWORD]; 0 takes a free port. The bound ports are
 // printed on one line: "http=PORT tcp=PORT https=PORT".
 using System;
 using System.Linq;
@@ -31,6 +32,7 @@ int Port(string name, int fallback)
     return i >= 0 && i + 1 < args.Length ? int.Parse(args[i + 1]) : fallback;
 }
 
+var account = Array.IndexOf(args, "--account") is var a && a >= 0 && a + 1 < args.Length ? args[a + 1] : null;
 var macros = new[] { ("101", "Film"), ("102", "Music"), ("103", "Speech"), ("104", "Non-sync") };
 var current = 0;
 var gain = "70";
@@ -107,11 +109,13 @@ async Task Soap(HttpContext context)
 app.MapPost("/web_services/dsp_sms/StaticControlPort", Soap);
 app.MapPost("/service/SystemManagementService_v1.1", Soap);
 
-// The sign-in page: a challenge without credentials, a session cookie with them.
+// The sign-in page: a challenge without credentials (or with others than the account's), a session cookie with them.
 app.MapGet("/{**path}", (HttpContext context) =>
 {
     if (!context.Request.IsHttps) return Results.NotFound();
-    if (!context.Request.Headers.Authorization.ToString().StartsWith("Basic ", StringComparison.Ordinal))
+    var authorization = context.Request.Headers.Authorization.ToString();
+    if (!authorization.StartsWith("Basic ", StringComparison.Ordinal) ||
+        account != null && authorization != "Basic " + Convert.ToBase64String(Encoding.UTF8.GetBytes(account)))
     {
         context.Response.Headers.WWWAuthenticate = "Basic realm=\"processor\"";
         return Results.Unauthorized();

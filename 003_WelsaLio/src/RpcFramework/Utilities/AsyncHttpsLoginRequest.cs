@@ -35,9 +35,11 @@ namespace RpcFramework.Utilities
         /// Constructor to create a new HTTPS aysnc login checking object.
         /// </summary>
         /// <param name="reqUrl">The URL to use in the login check, this will be the login URL for the system being connected to.</param>
-        public AsyncHttpsLoginRequest(string reqUrl)
+        /// <param name="credentials">The account to log in with; none gives the default application login credentials.</param>
+        public AsyncHttpsLoginRequest(string reqUrl, NetworkCredential credentials = null)
         {
             _reqUrl = reqUrl;
+            _credentials = credentials ?? new NetworkCredential("admin", "<password>");
 
             // Always configure this class to ignore the SSL certificate being presented by the remote device.
             CertificateHandling.SetupCertificateHandler();
@@ -86,8 +88,8 @@ namespace RpcFramework.Utilities
         #endregion
 
         /// <summary>
-        /// Create a login request to a URL, this will start a operation to the URL with default login credentials.
-        /// The default application login credentials are used. The timeout event will be fired if the operation times out.
+        /// Create a login request to a URL, this will start a operation to the URL with the credentials given to the constructor.
+        /// The timeout event will be fired if the operation times out.
         /// </summary>
         /// <param name="secondsTimeout">The timeout of the operation to the login url in seconds.</param>
         public void BeginLoginRequest(int secondsTimeout = 30)
@@ -101,10 +103,10 @@ namespace RpcFramework.Utilities
 
             _request = (HttpWebRequest)WebRequest.Create(_reqUrl);
             _request.Method = "GET";
-            _request.Credentials = new NetworkCredential("admin", "<password>");
+            _request.Credentials = _credentials;
             _request.KeepAlive = true;
             _request.CookieContainer = new CookieContainer();
-            IAsyncResult r = _request.BeginGetResponse(new AsyncCallback(RespCallback), null);
+            IAsyncResult r = _request.BeginGetResponse(new AsyncCallback(RespCallback), _request);
             ThreadPool.RegisterWaitForSingleObject(r.AsyncWaitHandle,
             new WaitOrTimerCallback(TimeoutCallback), null, secondsTimeout * 1000, true);
         }
@@ -117,10 +119,11 @@ namespace RpcFramework.Utilities
         {
             try
             {
-                _loginResponse = (HttpWebResponse)_request.EndGetResponse(result);
+                // The request comes with the result: a timeout may have dropped _request meanwhile.
+                _loginResponse = (HttpWebResponse)((HttpWebRequest)result.AsyncState).EndGetResponse(result);
                 using (HttpWebResponse r = _loginResponse)
                 {
-                    foreach (Cookie cook in _loginResponse.Cookies)
+                    foreach (Cookie cook in r.Cookies)
                     {
                         LoginCookies.Add(cook);
                     }
@@ -130,6 +133,8 @@ namespace RpcFramework.Utilities
             }
             catch (Exception ex)
             {
+                // A request that the timeout aborted has already raised OperationTimeout.
+                if (ex is WebException { Status: WebExceptionStatus.RequestCanceled }) return;
                 if (RequestError != null) RequestError(ex.Message);
             }
             finally

@@ -54,7 +54,7 @@ namespace WelsaLio.Device
 
         /// <summary>
         /// Reuses a client still in the Created state; any other state, or none, gets a fresh
-        /// client pointed at the unit's static control port.
+        /// client pointed at the unit's static control port, and the old one is aborted.
         /// </summary>
         protected override void InternalConnect(string address, BasicHttpBinding binding)
         {
@@ -62,6 +62,11 @@ namespace WelsaLio.Device
             {
                 if (sms == null || sms.State != CommunicationState.Created)
                 {
+                    if (sms != null)
+                    {
+                        sms.ChannelFactory.Faulted -= sms_Faulted;
+                        sms.Abort();
+                    }
                     sms = new SystemManagementService_v1_1Client(binding, new EndpointAddress(new Uri("http://" + address + "/web_services/dsp_sms/StaticControlPort")));
                     sms.ChannelFactory.Faulted += sms_Faulted;
                 }

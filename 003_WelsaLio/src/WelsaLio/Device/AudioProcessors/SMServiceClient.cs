@@ -45,6 +45,11 @@ namespace WelsaLio.Device.AudioProcessors
             {
                 if (TS62Client == null || TS62Client.State != System.ServiceModel.CommunicationState.Created)
                 {
+                    if (TS62Client != null)
+                    {
+                        TS62Client.ChannelFactory.Faulted -= LogonStatus;
+                        TS62Client.Abort();
+                    }
                     TS62Client = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.SystemManagementService_v1_1Client(_binding, new System.ServiceModel.EndpointAddress(new System.Uri("http://" + _ip + "/service/SystemManagementService_v1.1")));
                     TS62Client.ChannelFactory.Faulted += LogonStatus;
                 }

@@ -80,7 +80,7 @@ namespace WelsaLio.Device.AudioProcessors
                 return false;
             }
             _peek.BaseStream.Seek(-2, System.IO.SeekOrigin.End);
-            if (_peek.BaseStream.ReadByte() != 13 || _peek.BaseStream.ReadByte() != 10)
+            if (_peek.BaseStream.ReadByte() != 10 || _peek.BaseStream.ReadByte() != 10)
             {
                 return false;
             }
