@@ -38,7 +38,7 @@ namespace DeviceManagerDB
                 {
                     // Going through decimal keeps the float's short form, so 1.1f is stored as
                     // "1.1" rather than its binary expansion.
-                    devSetValue.VALUESTRING = Convert.ToDecimal((float)value).ToString();
+                    devSetValue.VALUESTRING = Convert.ToDecimal(Convert.ToSingle(value)).ToString();
                 }
             }
 
@@ -240,10 +240,11 @@ namespace DeviceManagerDB
                 sqlDDLTables.AppendLine(") ENGINE=InnoDB DEFAULT CHARSET=latin1;");
                 sqlDDLTables.AppendLine("");
 
-                // All statements go in one call; a failure stops the rest and is silently ignored.
+                // All statements go in one call; a failure stops the rest and reaches the caller.
                 db.Database.ExecuteSqlRaw(sqlDDLTables.ToString());
             } catch (Exception exGeneric)
             {
+                throw;
             }
         }
     }
