@@ -4,12 +4,19 @@ Imports System.Text
 
 Namespace Global.WelsaLio._Udp
     ''' <summary>
-    ''' A UDP socket that passes each text datagram it receives (UTF-8) to OnReceived.
+    ''' A UDP socket that raises _evReceived for each text datagram it receives (UTF-8).
     ''' </summary>
     Public MustInherit Class CUdpSocket
         Implements IDisposable
 
         Private _client As UdpClient
+
+        Public Structure S_ReceiveData
+            Public Sender As IPEndPoint
+            Public Value As String
+        End Structure
+
+        Public Event _evReceived(source As String, data As S_ReceiveData)
 
         Public ReadOnly Property _IsConnected As Boolean
             Get
@@ -49,14 +56,12 @@ Namespace Global.WelsaLio._Udp
             Do While _client Is client
                 Try
                     Dim result As UdpReceiveResult = Await client.ReceiveAsync()
-                    OnReceived(result.RemoteEndPoint, Encoding.UTF8.GetString(result.Buffer))
+                    RaiseEvent _evReceived(result.RemoteEndPoint.ToString(), New S_ReceiveData With {.Sender = result.RemoteEndPoint, .Value = Encoding.UTF8.GetString(result.Buffer)})
                 Catch
                     ' A refused earlier datagram is reported here; a closed socket ends the loop.
                 End Try
             Loop
         End Sub
-
-        Protected MustOverride Sub OnReceived(sender As IPEndPoint, value As String)
 
         Public Sub _Disconnect()
             Dim client As UdpClient = _client
@@ -76,13 +81,6 @@ Namespace Global.WelsaLio._Udp
     Public Class CSend
         Inherits CUdpSocket
 
-        Public Structure S_ReceiveData
-            Public Sender As IPEndPoint
-            Public Value As String
-        End Structure
-
-        Public Event _evReceived(source As String, data As S_ReceiveData)
-
         Public Sub _Connect(host As String, port As Integer, broadcast As Boolean)
             Dim client As New UdpClient With {.EnableBroadcast = broadcast}
             Try
@@ -99,10 +97,6 @@ Namespace Global.WelsaLio._Udp
             Client.Send(bytes, bytes.Length)
         End Sub
 
-        Protected Overrides Sub OnReceived(sender As IPEndPoint, value As String)
-            RaiseEvent _evReceived(sender.ToString(), New S_ReceiveData With {.Sender = sender, .Value = value})
-        End Sub
-
     End Class
 
     ''' <summary>
@@ -111,19 +105,8 @@ Namespace Global.WelsaLio._Udp
     Public Class CReceive
         Inherits CUdpSocket
 
-        Public Structure S_ReceiveData
-            Public Sender As IPEndPoint
-            Public Value As String
-        End Structure
-
-        Public Event _evReceived(source As String, data As S_ReceiveData)
-
         Public Sub _Connect(port As Integer)
             Open(New UdpClient(New IPEndPoint(IPAddress.Any, port)))
-        End Sub
-
-        Protected Overrides Sub OnReceived(sender As IPEndPoint, value As String)
-            RaiseEvent _evReceived(sender.ToString(), New S_ReceiveData With {.Sender = sender, .Value = value})
         End Sub
 
     End Class
