@@ -1,18 +1,22 @@
+using System;
+using System.Collections.Generic;
 using System.Linq;
+using System.ServiceModel;
+using WelsaLio.Device.AudioProcessors.API.DolbyCP950;
 
 namespace WelsaLio.Device.AudioProcessors
 {
     internal sealed class SMServiceClient : AudioProcessorDolbyCp850
     {
-        private WelsaLio.Device.AudioProcessors.API.DolbyCP950.SystemManagementService_v1_1Client TS62Client;
-        private System.Collections.Generic.List<WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro> __macros = new System.Collections.Generic.List<WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro>();
+        private SystemManagementService_v1_1Client sms;
+        private List<macro> m_MacroList = new List<macro>();
 
-        private static string FindMacroIndex(System.Collections.Generic.List<WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro> macros, string name)
+        private static string FindMacroIndex(List<macro> macros, string name)
         {
             string result = string.Empty;
-            for (int i = 0; i < System.Math.Min(macros.Count, 8); i++)
+            for (int i = 0; i < Math.Min(macros.Count, 8); i++)
             {
-                if (System.StringComparer.Ordinal.Equals(macros[i].name, name))
+                if (StringComparer.Ordinal.Equals(macros[i].name, name))
                 {
                     result = i.ToString(System.Globalization.CultureInfo.InvariantCulture);
                     break;
@@ -21,10 +25,10 @@ namespace WelsaLio.Device.AudioProcessors
             return result;
         }
 
-        private static WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro FindMacroId(System.Collections.Generic.List<WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro> macros, string name)
+        private static macro FindMacroById(List<macro> macros, string id)
         {
             int index;
-            if (!int.TryParse(name, out index))
+            if (!int.TryParse(id, out index))
             {
                 return null;
             }
@@ -35,145 +39,139 @@ namespace WelsaLio.Device.AudioProcessors
             return macros[index];
         }
 
-        private void LogonStatus(object sender, System.EventArgs e)
+        private void sms_Faulted(object sender, EventArgs e)
         {
         }
 
-        protected override void InternalConnect(string _ip, System.ServiceModel.BasicHttpBinding _binding)
+        protected override void InternalConnect(string address, BasicHttpBinding binding)
         {
             try
             {
-                if (TS62Client == null || TS62Client.State != System.ServiceModel.CommunicationState.Created)
+                if (sms == null || sms.State != CommunicationState.Created)
                 {
-                    if (TS62Client != null)
+                    if (sms != null)
                     {
-                        TS62Client.ChannelFactory.Faulted -= LogonStatus;
-                        TS62Client.Abort();
+                        sms.ChannelFactory.Faulted -= sms_Faulted;
+                        sms.Abort();
                     }
-                    TS62Client = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.SystemManagementService_v1_1Client(_binding, new System.ServiceModel.EndpointAddress(new System.Uri("http://" + _ip + "/service/SystemManagementService_v1.1")));
-                    TS62Client.ChannelFactory.Faulted += LogonStatus;
+                    sms = new SystemManagementService_v1_1Client(binding, new EndpointAddress(new Uri("http://" + address + "/service/SystemManagementService_v1.1")));
+                    sms.ChannelFactory.Faulted += sms_Faulted;
                 }
-                TS62Client.Open();
+                sms.Open();
             }
-            catch (System.Exception)
+            catch (Exception)
             {
-                TS62Client = null;
+                sms = null;
                 throw;
             }
         }
 
         protected override void InternalGetMacrosList()
         {
-            var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.listMacrosRequest() { };
+            var request = new listMacrosRequest();
 
             // Do another async request here to ensure UI doesn't block.
-            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.listMacrosRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro[]>(
-            TS62Client.BeginlistMacros, TS62Client.EndlistMacros, request, string.Empty,
-            delegate (WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro[] results, string source)
+            ExecuteMethod<listMacrosRequest, macro[]>(
+            sms.BeginlistMacros, sms.EndlistMacros, request, string.Empty,
+            delegate (macro[] results, string source)
             {
-                System.Collections.Generic.List<WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro> macroList = new System.Collections.Generic.List<WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro>();
+                List<macro> macroList = new List<macro>();
                 macroList.AddRange(results);
-                __macros = macroList;
+                m_MacroList = macroList;
             }
             );
         }
 
         protected override void InternalGetCurrentMacro()
         {
-            var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.getCurrentMacroRequest() { };
+            var request = new getCurrentMacroRequest();
 
-            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.getCurrentMacroRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.getCurrentMacroResponse>(
-            TS62Client.BegingetCurrentMacro, TS62Client.EndgetCurrentMacro, request, "DOLBY_AP1_MACRO_GET",
-                    delegate (WelsaLio.Device.AudioProcessors.API.DolbyCP950.getCurrentMacroResponse results, string source)
+            ExecuteMethod<getCurrentMacroRequest, getCurrentMacroResponse>(
+            sms.BegingetCurrentMacro, sms.EndgetCurrentMacro, request, StrReceiveCmdCurMacro,
+                    delegate (getCurrentMacroResponse results, string source)
                     {
-                        System.Collections.Generic.List<WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro> curMacroList = __macros;
-                        string returnString = FindMacroIndex(curMacroList, results.macro.name);
-                        WelsaLio_Device.AudioProcessor.S_Status s_Status = new WelsaLio_Device.AudioProcessor.S_Status()
+                        S_Devices[source] = new S_Status
                         {
-                            Value = returnString
+                            Value = FindMacroIndex(m_MacroList, results.macro.name)
                         };
-                        S_Devices[source] = s_Status;
                     }
             );
         }
 
         protected override void InternalGetMute()
         {
-            var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.getMuteRequest() { };
+            var request = new getMuteRequest();
 
             // Do another async request here to ensure UI doesn't block.
-            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.getMuteRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.getMuteResponse>(
-            TS62Client.BegingetMute, TS62Client.EndgetMute, request, "DOLBY_AP1_MUTE_GET",
-            delegate (WelsaLio.Device.AudioProcessors.API.DolbyCP950.getMuteResponse results, string source)
+            ExecuteMethod<getMuteRequest, getMuteResponse>(
+            sms.BegingetMute, sms.EndgetMute, request, StrReceiveCmdMute,
+            delegate (getMuteResponse results, string source)
             {
-                WelsaLio_Device.AudioProcessor.S_Status s_Status = new WelsaLio_Device.AudioProcessor.S_Status()
+                S_Devices[source] = new S_Status
                 {
-                    Value = results.isMuted ? "true" : "false"
+                    Value = results.isMuted ? StrCMD_RX_MUTE_RSP_SHIFT_ON : StrCMD_RX_MUTE_RSP_SHIFT_OFF
                 };
-                S_Devices[source] = s_Status;
             }
             );
         }
 
-        private void _GetGainImplCallback(WelsaLio.Device.AudioProcessors.API.DolbyCP950.getGainResponse results, string source)
+        private void GetGainCallback(getGainResponse results, string source)
         {
-            WelsaLio_Device.AudioProcessor.S_Status s_Status = new WelsaLio_Device.AudioProcessor.S_Status()
+            S_Devices[source] = new S_Status
             {
                 Value = results.gain
             };
-            S_Devices[source] = s_Status;
         }
 
         protected override void InternalGetGain()
         {
-            var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.getGainRequest() { };
+            var request = new getGainRequest();
 
             // Do another async request here to ensure UI doesn't block.
-            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.getGainRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.getGainResponse>(
-            TS62Client.BegingetGain, TS62Client.EndgetGain, request, "DOLBY_AP1_GAIN_GET", _GetGainImplCallback);
+            ExecuteMethod<getGainRequest, getGainResponse>(
+            sms.BegingetGain, sms.EndgetGain, request, StrReceiveCmdGain, GetGainCallback);
         }
 
         protected override bool InternalIsConnected()
         {
-            if (TS62Client == null)
+            if (sms == null)
             {
                 return false;
             }
-            return TS62Client.ChannelFactory.State == System.ServiceModel.CommunicationState.Opened;
+            return sms.ChannelFactory.State == CommunicationState.Opened;
         }
 
-        protected override void InternalSetGain(string _value)
+        protected override void InternalSetGain(string gain)
         {
-            var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.setGainRequest() { gain = _value };
-            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.setGainRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.setGainResponse>(
-            TS62Client.BeginsetGain, TS62Client.EndsetGain, request);
+            var request = new setGainRequest { gain = gain };
+            ExecuteMethod<setGainRequest, setGainResponse>(
+            sms.BeginsetGain, sms.EndsetGain, request);
         }
 
-        protected override void InternalSetMacro(string _name)
+        protected override void InternalSetMacro(string macroIdx)
         {
-            System.Collections.Generic.List<WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro> curMacroList = __macros;
-            WelsaLio.Device.AudioProcessors.API.DolbyCP950.macro result = FindMacroId(curMacroList, _name);
+            macro result = FindMacroById(m_MacroList, macroIdx);
             if (result == null)
             {
                 return;
             }
-            var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.setCurrentMacroRequest() { id = result.id };
+            var request = new setCurrentMacroRequest { id = result.id };
 
-            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.setCurrentMacroRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.setCurrentMacroResponse>(
-                TS62Client.BeginsetCurrentMacro, TS62Client.EndsetCurrentMacro, request);
+            ExecuteMethod<setCurrentMacroRequest, setCurrentMacroResponse>(
+                sms.BeginsetCurrentMacro, sms.EndsetCurrentMacro, request);
         }
 
-        protected override void InternalSetMute(bool _value)
+        protected override void InternalSetMute(bool muteEnabled)
         {
             // Perform the Async request.
-            var request = new WelsaLio.Device.AudioProcessors.API.DolbyCP950.setMuteRequest() { shouldBeMuted = _value };
-            ExecuteMethod<WelsaLio.Device.AudioProcessors.API.DolbyCP950.setMuteRequest, WelsaLio.Device.AudioProcessors.API.DolbyCP950.setMuteResponse>(
-            TS62Client.BeginsetMute, TS62Client.EndsetMute, request);
+            var request = new setMuteRequest { shouldBeMuted = muteEnabled };
+            ExecuteMethod<setMuteRequest, setMuteResponse>(
+            sms.BeginsetMute, sms.EndsetMute, request);
         }
 
-        public override System.Collections.Generic.IEnumerable<System.String> GetMacroArray()
+        public override IEnumerable<string> GetMacroArray()
         {
-            return __macros.Select(a => a.name);
+            return m_MacroList.Select(a => a.name);
         }
     }
 }
