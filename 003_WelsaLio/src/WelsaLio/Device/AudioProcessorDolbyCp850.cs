@@ -64,7 +64,7 @@ namespace WelsaLio.Device
             StrCMD_RX_CEVNT_4, StrCMD_RX_CEVNT_5, StrCMD_RX_CEVNT_6, StrCMD_RX_CEVNT_7
         };
 
-        protected readonly ConcurrentDictionary<string, S_Status> S_Devices = new ConcurrentDictionary<string, S_Status>();
+        protected readonly ConcurrentDictionary<string, S_Status> Statuses = new ConcurrentDictionary<string, S_Status>();
 
         private readonly object m_QueueLock = new object();
         private Task m_Queue = Task.CompletedTask;
@@ -105,7 +105,7 @@ namespace WelsaLio.Device
 
         public override S_Status GetStatus(string key)
         {
-            return S_Devices.TryGetValue(key, out var status) ? status : default;
+            return Statuses.TryGetValue(key, out var status) ? status : default;
         }
 
         /// <summary>The text protocol has no macro list: its macros are the eight positions.</summary>
@@ -188,7 +188,7 @@ namespace WelsaLio.Device
         }
 
         /// <summary>Names the status key of a reply line's code; an empty name drops the line.</summary>
-        protected virtual string StrHandleResp(string function, ref string xml)
+        protected virtual string StrHandleResp(string function, ref string value)
         {
             return function;
         }
@@ -239,7 +239,7 @@ namespace WelsaLio.Device
                     var separator = line.IndexOf(StrSeperator, StringComparison.Ordinal);
                     var value = separator < 0 ? string.Empty : line.Substring(separator + StrSeperator.Length);
                     var key = StrHandleResp(separator < 0 ? line : line.Substring(0, separator), ref value);
-                    if (key.Length > 0) S_Devices[key] = new S_Status { Value = value };
+                    if (key.Length > 0) Statuses[key] = new S_Status { Value = value };
                 }
             }));
         }

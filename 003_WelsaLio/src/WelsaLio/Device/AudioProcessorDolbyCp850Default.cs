@@ -73,7 +73,7 @@ namespace WelsaLio.Device
         /// Maps a reply's command code back to its function name and, for macros, rewrites the
         /// payload in place to the position value; unmatched payloads are left unchanged.
         /// </summary>
-        protected override string StrHandleResp(string function, ref string xml)
+        protected override string StrHandleResp(string function, ref string value)
         {
             var ret = string.Empty;
             // Lower-cased before matching, so codes are compared in lower case.
@@ -87,31 +87,31 @@ namespace WelsaLio.Device
                     break;
                 case StrCmdMacro:
                     ret = StrFunMacro;
-                    switch (xml)
+                    switch (value)
                     {
                         case StrRespMacro0:
-                            xml = StrCMD_RX_CEVNT_0;
+                            value = StrCMD_RX_CEVNT_0;
                             break;
                         case StrRespMacro1:
-                            xml = StrCMD_RX_CEVNT_1;
+                            value = StrCMD_RX_CEVNT_1;
                             break;
                         case StrRespMacro2:
-                            xml = StrCMD_RX_CEVNT_2;
+                            value = StrCMD_RX_CEVNT_2;
                             break;
                         case StrRespMacro3:
-                            xml = StrCMD_RX_CEVNT_3;
+                            value = StrCMD_RX_CEVNT_3;
                             break;
                         case StrRespMacro4:
-                            xml = StrCMD_RX_CEVNT_4;
+                            value = StrCMD_RX_CEVNT_4;
                             break;
                         case StrRespMacro5:
-                            xml = StrCMD_RX_CEVNT_5;
+                            value = StrCMD_RX_CEVNT_5;
                             break;
                         case StrRespMacro6:
-                            xml = StrCMD_RX_CEVNT_6;
+                            value = StrCMD_RX_CEVNT_6;
                             break;
                         case StrRespMacro7:
-                            xml = StrCMD_RX_CEVNT_7;
+                            value = StrCMD_RX_CEVNT_7;
                             break;
                     }
 

@@ -88,10 +88,10 @@ namespace WelsaLio.Device
 
             // The list is built whole and then swapped in, so readers holding the old reference
             // never see a half-filled list.
-            ExecuteMethod(sms.BeginlistMacros, sms.EndlistMacros, request, string.Empty, (c, l) =>
+            ExecuteMethod(sms.BeginlistMacros, sms.EndlistMacros, request, string.Empty, (result, key) =>
             {
                 var list = new System.Collections.Generic.List<macro>();
-                list.AddRange(c);
+                list.AddRange(result);
                 m_MacroList = list;
             });
         }
@@ -102,12 +102,12 @@ namespace WelsaLio.Device
 
             // The reported macro is stored as its position in the cached list, so the list must be
             // fetched first, or the status will be empty.
-            ExecuteMethod(sms.BegingetCurrentMacro, sms.EndgetCurrentMacro, request, StrReceiveCmdCurMacro, (c, l) =>
+            ExecuteMethod(sms.BegingetCurrentMacro, sms.EndgetCurrentMacro, request, StrReceiveCmdCurMacro, (result, key) =>
             {
                 var list = m_MacroList;
-                string macroIdx = GetMacroId(list, c.macro.name);
+                string macroIdx = GetMacroId(list, result.macro.name);
 
-                S_Devices[l] = new WelsaLio_Device.AudioProcessor.S_Status { Value = macroIdx };
+                Statuses[key] = new WelsaLio_Device.AudioProcessor.S_Status { Value = macroIdx };
             });
         }
 
@@ -118,9 +118,9 @@ namespace WelsaLio.Device
             ExecuteMethod(sms.BegingetMute, sms.EndgetMute,
                 request,
                 StrReceiveCmdMute,
-                (c, l) =>
+                (result, key) =>
                 {
-                    S_Devices[l] = new WelsaLio_Device.AudioProcessor.S_Status { Value = c.isMuted ? StrCMD_RX_MUTE_RSP_SHIFT_ON : StrCMD_RX_MUTE_RSP_SHIFT_OFF };
+                    Statuses[key] = new WelsaLio_Device.AudioProcessor.S_Status { Value = result.isMuted ? StrCMD_RX_MUTE_RSP_SHIFT_ON : StrCMD_RX_MUTE_RSP_SHIFT_OFF };
                 });
         }
 
@@ -129,9 +129,9 @@ namespace WelsaLio.Device
             var request = new getGainRequest();
 
             ExecuteMethod(sms.BegingetGain, sms.EndgetGain, request, StrReceiveCmdGain,
-                (c, l) =>
+                (result, key) =>
                 {
-                    S_Devices[l] = new WelsaLio_Device.AudioProcessor.S_Status { Value = c.gain };
+                    Statuses[key] = new WelsaLio_Device.AudioProcessor.S_Status { Value = result.gain };
                 });
         }
 

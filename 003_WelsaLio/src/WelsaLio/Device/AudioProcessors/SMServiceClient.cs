@@ -90,7 +90,7 @@ namespace WelsaLio.Device.AudioProcessors
             sms.BegingetCurrentMacro, sms.EndgetCurrentMacro, request, StrReceiveCmdCurMacro,
                     delegate (getCurrentMacroResponse results, string source)
                     {
-                        S_Devices[source] = new S_Status
+                        Statuses[source] = new S_Status
                         {
                             Value = FindMacroIndex(m_MacroList, results.macro.name)
                         };
@@ -107,7 +107,7 @@ namespace WelsaLio.Device.AudioProcessors
             sms.BegingetMute, sms.EndgetMute, request, StrReceiveCmdMute,
             delegate (getMuteResponse results, string source)
             {
-                S_Devices[source] = new S_Status
+                Statuses[source] = new S_Status
                 {
                     Value = results.isMuted ? StrCMD_RX_MUTE_RSP_SHIFT_ON : StrCMD_RX_MUTE_RSP_SHIFT_OFF
                 };
@@ -117,7 +117,7 @@ namespace WelsaLio.Device.AudioProcessors
 
         private void GetGainCallback(getGainResponse results, string source)
         {
-            S_Devices[source] = new S_Status
+            Statuses[source] = new S_Status
             {
                 Value = results.gain
             };
