@@ -51,11 +51,11 @@ namespace DeviceManagerDB
         /// </summary>
         public static T GetDeviceSettingsKeyValue<T>(string key, ICollection<DeviceSetting> dev)
         {
-            object strValues = new object();
+            object value = new object();
 
             if (typeof(T) == typeof(string))
             {
-                strValues = dev
+                value = dev
                 .Where(x => x.KEY1 == key)
                 .Select(x => x.VALUESTRING)
                 .FirstOrDefault();
@@ -70,7 +70,7 @@ namespace DeviceManagerDB
                 .FirstOrDefault();
 
                 // Unparsable text throws FormatException; parsing uses the current culture.
-                strValues = Convert.ToInt64(textValue);
+                value = Convert.ToInt64(textValue);
             }
             if (typeof(T) == typeof(float))
             {
@@ -80,10 +80,10 @@ namespace DeviceManagerDB
                 .FirstOrDefault();
 
                 // Same rule as long: missing key yields 0f, bad text throws.
-                strValues = (float)Convert.ToDecimal(textValue);
+                value = (float)Convert.ToDecimal(textValue);
             }
 
-            return (T)strValues;
+            return (T)value;
         }
 
         public static long GetDeviceTagDetailAsLong(string key, IGrouping<long, DeviceTagDetail> dev)
@@ -113,11 +113,11 @@ namespace DeviceManagerDB
         /// </summary>
         public static T GetDeviceTagDetailKeyValue<T>(string key, IGrouping<long, DeviceTagDetail> dev)
         {
-            object strValues = new object();
+            object value = new object();
 
             if (typeof(T) == typeof(string))
             {
-                strValues = dev
+                value = dev
                 .Where(x => x.KEY1 == key)
                 .Select(x => x.VALUESTRING)
                 .FirstOrDefault();
@@ -129,7 +129,7 @@ namespace DeviceManagerDB
                 .Select(x => x.VALUESTRING)
                 .FirstOrDefault();
 
-                strValues = Convert.ToInt64(textValue);
+                value = Convert.ToInt64(textValue);
             }
             if (typeof(T) == typeof(float))
             {
@@ -138,15 +138,15 @@ namespace DeviceManagerDB
                 .Select(x => x.VALUESTRING)
                 .FirstOrDefault();
 
-                strValues = (float)Convert.ToDecimal(textValue);
+                value = (float)Convert.ToDecimal(textValue);
             }
 
-            return (T)strValues;
+            return (T)value;
         }
 
         /// <summary>
-        /// Match ignores case, and the comparer cannot be translated to SQL, so every instance row
-        /// is loaded and filtered in memory.
+        /// Finds the instance by name ignoring case: the comparison becomes an SQL equality on NAME,
+        /// which the column's case-insensitive collation decides.
         /// </summary>
         public static long GetInstanceId(string instanceName,DeviceManagerContext db)
         {
@@ -160,7 +160,7 @@ namespace DeviceManagerDB
                 // missing id.
                 Console.WriteLine("instanza non trovata: " + instanceName);
                 Environment.Exit(-1);
-            };
+            }
 
             return inst.ID;
         }
@@ -175,9 +175,9 @@ namespace DeviceManagerDB
             try
             {
                 // Failures are swallowed so the DDL step below still runs.
-                var res = db.Database.EnsureCreated();
+                db.Database.EnsureCreated();
             }
-            catch (Exception exGeneric)
+            catch (Exception)
             {
             }
 
@@ -242,7 +242,7 @@ namespace DeviceManagerDB
 
                 // All statements go in one call; a failure stops the rest and reaches the caller.
                 db.Database.ExecuteSqlRaw(sqlDDLTables.ToString());
-            } catch (Exception exGeneric)
+            } catch (Exception)
             {
                 throw;
             }
