@@ -12,7 +12,7 @@ namespace DeviceManagerDB
         /// </summary>
         public static InstanceSetting AddOrUpdateSetting(this DeviceManagerContext ctx, IQueryable<InstanceSetting> cachedQuery, string key, string value, long instanceId)
         {
-            var setting = cachedQuery.FirstOrDefault(db => StringComparer.OrdinalIgnoreCase.Compare(db.KEY1, key) == 0 );
+            var setting = cachedQuery.FirstOrDefault(x => StringComparer.OrdinalIgnoreCase.Compare(x.KEY1, key) == 0 );
 
             if (setting == null)
             {
